@@ -11,6 +11,6 @@ Public Class notification
     End Sub
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 End Class

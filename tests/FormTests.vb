@@ -1,0 +1,99 @@
+''' <summary>
+''' Each job of the program, driven through its own forms as a user drives them: controls found by
+''' name, boxes checked, buttons clicked. Each test runs on a thread of its own, so that it gets
+''' fresh default form instances, as the program does at its start.
+''' </summary>
+Public Class FormTests
+
+    <Fact>
+    Public Sub StartShowsTheSplashThenTheMainWindow()
+        Dim sawSplash As Boolean
+        Dim splashText As String = ""
+        Dim mainText As String = ""
+        Dim tabs As String = ""
+        Dim attachEnabled As Boolean = True
+        Dim started As Boolean
+        ' The splash lives on a thread of its own while the main window is made, so it is looked
+        ' for from another thread.
+        Dim watcher As New Threading.Thread(
+            Sub()
+                Do
+                    Try
+                        Dim shown As splash = Application.OpenForms.OfType(Of splash)().FirstOrDefault()
+                        If shown IsNot Nothing AndAlso shown.Visible Then
+                            splashText = shown.Label1.Text & "|" & shown.Label2.Text
+                            sawSplash = True
+                        End If
+                    Catch ex As InvalidOperationException
+                        ' The list of open forms changed while it was read.
+                    End Try
+                    Threading.Thread.Sleep(5)
+                Loop Until sawSplash OrElse started
+            End Sub)
+        watcher.Start()
+        RunOnUiThread(
+            Sub()
+                Dim timer As New Timer With {.Interval = 20}
+                AddHandler timer.Tick,
+                    Sub()
+                        Dim main As Form1 = Application.OpenForms.OfType(Of Form1)().FirstOrDefault()
+                        If main Is Nothing OrElse Not main.Visible OrElse Application.OpenForms.OfType(Of splash)().Any() Then Return
+                        timer.Stop()
+                        mainText = main.Text
+                        tabs = main.TabControl1.TabPages(0).Text & "|" & main.TabControl1.TabPages(1).Text
+                        attachEnabled = main.Button3.Enabled
+                        main.Close()
+                    End Sub
+                timer.Start()
+                GetType(Form1).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}})
+            End Sub)
+        started = True
+        watcher.Join()
+
+        Assert.True(sawSplash)
+        Assert.Equal("IO Connection Analysis|Loading Components......", splashText)
+        Assert.Equal("IO Connection Analysis", mainText)
+        Assert.Equal("Inbound\Outbound [all traffic]|Filtered Data [only remote traffic]", tabs)
+        Assert.False(attachEnabled)
+    End Sub
+
+    <Fact>
+    Public Sub FilteredViewLeavesOutThisMachineAndShortNames()
+        RunOnUiThread(
+            Sub()
+                Dim main As Form1 = Global.io_connectionanalysis.My.MyProject.Forms.Form1
+                Dim properties = System.Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties()
+                Dim thisMachine As String = properties.HostName & "." & properties.DomainName
+                main.DataGridView1.Rows.Add(New String() {"a", "1", "o", "l", thisMachine, "80", "1", "2"})
+                main.DataGridView1.Rows.Add(New String() {"b", "2", "o", "l", "ab", "81", "1", "2"})
+                main.DataGridView1.Rows.Add(New String() {"c", "3", "o", "l", "", "82", "1", "2"})
+                main.DataGridView1.Rows.Add(New String() {"d", "4", "dom\user", "here", "remote.example", "83", "7", "50"})
+
+                main.filterRemote()
+
+                Dim kept As DataGridViewRow = main.DataGridView3.Rows(0)
+                Assert.Equal(2, main.DataGridView3.Rows.Count) ' the kept row and the grid's new-row line
+                Assert.Equal(New Object() {"d", "4", "dom\user", "here", "remote.example", "83", "7", "50"},
+                             kept.Cells.Cast(Of DataGridViewCell)().Select(Function(cell) cell.Value).ToArray())
+                Assert.Same(main.TabPage3, main.TabControl1.SelectedTab)
+                main.Dispose()
+            End Sub)
+    End Sub
+
+    Private Shared Sub RunOnUiThread(work As Action)
+        Dim failure As Exception = Nothing
+        Dim worker As New Threading.Thread(
+            Sub()
+                Try
+                    work()
+                Catch ex As Exception
+                    failure = ex
+                End Try
+            End Sub)
+        worker.IsBackground = True
+        worker.SetApartmentState(Threading.ApartmentState.STA)
+        worker.Start()
+        Assert.True(worker.Join(TimeSpan.FromMinutes(1)), "The window did not finish in time.")
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+End Class
