@@ -55,12 +55,12 @@ Public Class IPHelpers
             End If
             Dim tcpRecordsTable As MIB_TCPTABLE_OWNER_PID = DirectCast(Marshal.PtrToStructure(tcpTableRecordPtr, GetType(MIB_TCPTABLE_OWNER_PID)), MIB_TCPTABLE_OWNER_PID)
             ' The rows begin right after the 4-byte entry count.
-            Dim tcpRowPtr As IntPtr = New IntPtr(tcpTableRecordPtr.ToInt32() + Marshal.SizeOf(tcpRecordsTable.NumberOfEntries))
+            Dim tcpRowPtr As IntPtr = New IntPtr(tcpTableRecordPtr.ToInt64() + Marshal.SizeOf(tcpRecordsTable.NumberOfEntries))
             Dim tcpConnections As New List(Of MIB_TCPROW_OWNER_PID)()
             For i As Integer = 0 To tcpRecordsTable.NumberOfEntries - 1
                 Dim tcpRow As MIB_TCPROW_OWNER_PID = DirectCast(Marshal.PtrToStructure(tcpRowPtr, GetType(MIB_TCPROW_OWNER_PID)), MIB_TCPROW_OWNER_PID)
                 tcpConnections.Add(tcpRow)
-                tcpRowPtr = New IntPtr(tcpRowPtr.ToInt32() + Marshal.SizeOf(tcpRow))
+                tcpRowPtr = New IntPtr(tcpRowPtr.ToInt64() + Marshal.SizeOf(tcpRow))
             Next
             Marshal.FreeHGlobal(tcpTableRecordPtr)
             Return tcpConnections

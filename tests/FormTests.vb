@@ -5,6 +5,8 @@
 ''' </summary>
 Public Class FormTests
 
+    Private Shared ReadOnly ThisPid As String = Process.GetCurrentProcess().Id.ToString()
+
     <Fact>
     Public Sub StartShowsTheSplashThenTheMainWindow()
         Dim sawSplash As Boolean
@@ -58,6 +60,61 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub AcquireDataShowsTheNotificationThenListsTheConnections()
+        Using connection As New LoopbackConnection
+            RunOnUiThread(
+                Sub()
+                    Dim main As Form1 = Global.io_connectionanalysis.My.MyProject.Forms.Form1
+                    main.Show()
+                    Dim dialogText As String = Nothing
+                    Dim rowsBeforeClose As Integer
+                    Dim timer As New Timer With {.Interval = 50}
+                    AddHandler timer.Tick,
+                        Sub()
+                            Dim dialog As notification = Application.OpenForms.OfType(Of notification)().FirstOrDefault()
+                            If dialog Is Nothing OrElse Not dialog.Visible Then Return
+                            timer.Stop()
+                            dialogText = dialog.TextBox1.Text
+                            rowsBeforeClose = RowsOf(main.DataGridView1, connection.Port).Count
+                            dialog.Button1.PerformClick()
+                        End Sub
+                    timer.Start()
+                    main.Button2.PerformClick()
+
+                    Assert.False(String.IsNullOrWhiteSpace(dialogText))
+                    Assert.NotEqual(0, rowsBeforeClose)
+                    Assert.NotEmpty(RowsOf(main.DataGridView1, connection.Port))
+                    Assert.NotEmpty(RowsOf(main.DataGridView3, connection.Port))
+                    Assert.Same(main.TabPage3, main.TabControl1.SelectedTab)
+                    Assert.True(main.Button3.Enabled)
+                    main.Dispose()
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AcquireDataWithoutNotificationListsTheConnections()
+        Using connection As New LoopbackConnection
+            RunOnUiThread(
+                Sub()
+                    Dim main As Form1 = ShowMainWindow()
+                    main.CheckBox2.Checked = True
+                    main.Button2.PerformClick()
+
+                    Dim rows As List(Of DataGridViewRow) = RowsOf(main.DataGridView1, connection.Port)
+                    Assert.NotEmpty(rows)
+                    Dim processName As String = Process.GetCurrentProcess().ProcessName
+                    Assert.StartsWith(processName, CStr(rows(0).Cells(0).Value))
+                    Assert.Equal("localhost", rows(0).Cells(4).Value)
+                    Assert.Equal(" ", rows(0).Cells(6).Value)
+                    Assert.NotEmpty(RowsOf(main.DataGridView3, connection.Port))
+                    Assert.True(main.Button3.Enabled)
+                    main.Dispose()
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FilteredViewLeavesOutThisMachineAndShortNames()
         RunOnUiThread(
             Sub()
@@ -80,6 +137,20 @@ Public Class FormTests
             End Sub)
     End Sub
 
+    Private Shared Function ShowMainWindow() As Form1
+        Dim main As Form1 = Global.io_connectionanalysis.My.MyProject.Forms.Form1
+        main.Show()
+        Return main
+    End Function
+
+    ''' <summary>
+    ''' The grid rows of this test process whose local port is the listener's.
+    ''' </summary>
+    Private Shared Function RowsOf(grid As DataGridView, port As Integer) As List(Of DataGridViewRow)
+        Return grid.Rows.Cast(Of DataGridViewRow)().Where(
+            Function(row) CStr(row.Cells(1).Value) = ThisPid AndAlso CStr(row.Cells(5).Value) = port.ToString()).ToList()
+    End Function
+
     Private Shared Sub RunOnUiThread(work As Action)
         Dim failure As Exception = Nothing
         Dim worker As New Threading.Thread(
@@ -96,4 +167,33 @@ Public Class FormTests
         Assert.True(worker.Join(TimeSpan.FromMinutes(1)), "The window did not finish in time.")
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
+
+    ''' <summary>
+    ''' A TCP listener on 127.0.0.1 with one client connected to it, both owned by this process.
+    ''' </summary>
+    Private NotInheritable Class LoopbackConnection
+        Implements IDisposable
+
+        Private ReadOnly listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Private ReadOnly client As New Net.Sockets.TcpClient()
+        Private ReadOnly accepted As Net.Sockets.TcpClient
+
+        Public Sub New()
+            listener.Start()
+            client.Connect(Net.IPAddress.Loopback, Port)
+            accepted = listener.AcceptTcpClient()
+        End Sub
+
+        Public ReadOnly Property Port As Integer
+            Get
+                Return CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+            End Get
+        End Property
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            accepted.Close()
+            client.Close()
+            listener.Stop()
+        End Sub
+    End Class
 End Class
