@@ -87,7 +87,6 @@ Public Class FormTests
                     Assert.NotEmpty(RowsOf(main.DataGridView3, connection.Port))
                     Assert.Same(main.TabPage3, main.TabControl1.SelectedTab)
                     Assert.True(main.Button3.Enabled)
-                    main.Dispose()
                 End Sub)
         End Using
     End Sub
@@ -109,7 +108,45 @@ Public Class FormTests
                     Assert.Equal(" ", rows(0).Cells(6).Value)
                     Assert.NotEmpty(RowsOf(main.DataGridView3, connection.Port))
                     Assert.True(main.Button3.Enabled)
-                    main.Dispose()
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StatsFillProcessorAndMemory()
+        Using connection As New LoopbackConnection
+            RunOnUiThread(
+                Sub()
+                    Dim main As Form1 = ShowMainWindow()
+                    main.CheckBox2.Checked = True
+                    main.grabCounters.Checked = True
+                    main.Button2.PerformClick()
+
+                    Dim rows As List(Of DataGridViewRow) = RowsOf(main.DataGridView1, connection.Port)
+                    Assert.NotEmpty(rows)
+                    Dim processor As Integer
+                    Assert.True(Integer.TryParse(CStr(rows(0).Cells(6).Value), processor))
+                    Assert.True(CDbl(rows(0).Cells(7).Value) > 0)
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AttachOwnersFillsTheOwnerOfEachProcess()
+        Using connection As New LoopbackConnection
+            RunOnUiThread(
+                Sub()
+                    Dim main As Form1 = ShowMainWindow()
+                    main.CheckBox2.Checked = True
+                    main.Button2.PerformClick()
+                    main.Button3.PerformClick()
+
+                    Dim owner As String = Environment.MachineName & "\" & Environment.UserName
+                    For Each grid As DataGridView In {main.DataGridView1, main.DataGridView3}
+                        Dim rows As List(Of DataGridViewRow) = RowsOf(grid, connection.Port)
+                        Assert.NotEmpty(rows)
+                        Assert.All(rows, Sub(row) Assert.Equal(owner, row.Cells(2).Value))
+                    Next
                 End Sub)
         End Using
     End Sub
@@ -133,7 +170,6 @@ Public Class FormTests
                 Assert.Equal(New Object() {"d", "4", "dom\user", "here", "remote.example", "83", "7", "50"},
                              kept.Cells.Cast(Of DataGridViewCell)().Select(Function(cell) cell.Value).ToArray())
                 Assert.Same(main.TabPage3, main.TabControl1.SelectedTab)
-                main.Dispose()
             End Sub)
     End Sub
 
@@ -159,6 +195,10 @@ Public Class FormTests
                     work()
                 Catch ex As Exception
                     failure = ex
+                Finally
+                    ' Disposes this thread's default instances, so that no form outlives its test.
+                    Global.io_connectionanalysis.My.MyProject.Forms.Form1 = Nothing
+                    Global.io_connectionanalysis.My.MyProject.Forms.notification = Nothing
                 End Try
             End Sub)
         worker.IsBackground = True
