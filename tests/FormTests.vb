@@ -14,7 +14,7 @@ Public Class FormTests
         Dim mainText As String = ""
         Dim tabs As String = ""
         Dim attachEnabled As Boolean = True
-        Dim started As Boolean
+        Dim finished As Boolean
         ' The splash lives on a thread of its own while the main window is made, so it is looked
         ' for from another thread.
         Dim watcher As New Threading.Thread(
@@ -30,8 +30,9 @@ Public Class FormTests
                         ' The list of open forms changed while it was read.
                     End Try
                     Threading.Thread.Sleep(5)
-                Loop Until sawSplash OrElse started
+                Loop Until sawSplash OrElse finished
             End Sub)
+        watcher.IsBackground = True
         watcher.Start()
         RunOnUiThread(
             Sub()
@@ -49,7 +50,7 @@ Public Class FormTests
                 timer.Start()
                 GetType(Form1).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}})
             End Sub)
-        started = True
+        finished = True
         watcher.Join()
 
         Assert.True(sawSplash)
@@ -96,9 +97,7 @@ Public Class FormTests
         Using connection As New LoopbackConnection
             RunOnUiThread(
                 Sub()
-                    Dim main As Form1 = ShowMainWindow()
-                    main.CheckBox2.Checked = True
-                    main.Button2.PerformClick()
+                    Dim main As Form1 = AcquireWithoutNotification(withStats:=False)
 
                     Dim rows As List(Of DataGridViewRow) = RowsOf(main.DataGridView1, connection.Port)
                     Assert.NotEmpty(rows)
@@ -117,10 +116,7 @@ Public Class FormTests
         Using connection As New LoopbackConnection
             RunOnUiThread(
                 Sub()
-                    Dim main As Form1 = ShowMainWindow()
-                    main.CheckBox2.Checked = True
-                    main.grabCounters.Checked = True
-                    main.Button2.PerformClick()
+                    Dim main As Form1 = AcquireWithoutNotification(withStats:=True)
 
                     Dim rows As List(Of DataGridViewRow) = RowsOf(main.DataGridView1, connection.Port)
                     Assert.NotEmpty(rows)
@@ -136,9 +132,7 @@ Public Class FormTests
         Using connection As New LoopbackConnection
             RunOnUiThread(
                 Sub()
-                    Dim main As Form1 = ShowMainWindow()
-                    main.CheckBox2.Checked = True
-                    main.Button2.PerformClick()
+                    Dim main As Form1 = AcquireWithoutNotification(withStats:=False)
                     main.Button3.PerformClick()
 
                     Dim owner As String = Environment.MachineName & "\" & Environment.UserName
@@ -173,9 +167,15 @@ Public Class FormTests
             End Sub)
     End Sub
 
-    Private Shared Function ShowMainWindow() As Form1
+    ''' <summary>
+    ''' Shows the main window and clicks "Acquire Data" with the launch notification disabled.
+    ''' </summary>
+    Private Shared Function AcquireWithoutNotification(withStats As Boolean) As Form1
         Dim main As Form1 = Global.io_connectionanalysis.My.MyProject.Forms.Form1
         main.Show()
+        main.CheckBox2.Checked = True
+        main.grabCounters.Checked = withStats
+        main.Button2.PerformClick()
         Return main
     End Function
 
