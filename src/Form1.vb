@@ -2,9 +2,6 @@ Imports System.Threading.Timer
 
 Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' Lets the BackgroundWorker handlers write to the grids and buttons from their worker
-        ' threads without raising the cross-thread exception.
-        Control.CheckForIllegalCrossThreadCalls = False
 
     End Sub
 
@@ -52,11 +49,12 @@ Public Class Form1
         Dim r As String
 
         For Each connection In a.GetAllConnections
-            sb.AppendFormat("{0}" & vbTab & vbTab & "{1}" & vbTab & "{2}", Process.GetProcessById(connection.PID).ProcessName, New System.Net.IPAddress(connection.localAddress).ToString, connection.LocalPort1 * 256 + connection.LocalPort2)
-            sb.AppendLine()
-            ' Any failure in the host lookups or process calls below skips the whole connection,
-            ' so it never reaches the grid.
+            ' Any failure in the process calls or host lookups below, such as a process that has
+            ' exited since the table was read, skips the whole connection, so it never reaches the
+            ' grid.
             Try
+                sb.AppendFormat("{0}" & vbTab & vbTab & "{1}" & vbTab & "{2}", Process.GetProcessById(connection.PID).ProcessName, New System.Net.IPAddress(connection.localAddress).ToString, connection.LocalPort1 * 256 + connection.LocalPort2)
+                sb.AppendLine()
                 m_ClientName = GetHostNameFromIP(New System.Net.IPAddress(connection.localAddress).ToString)
                 r = GetHostNameFromIP(New System.Net.IPAddress(connection.RemoteAddress).ToString)
                 Dim m_value As String
@@ -175,9 +173,9 @@ Public Class Form1
             Dim hostname As String = System.Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties().HostName
             Dim domain As String = System.Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties().DomainName
             Dim entirehost As String
-            ' The full local name, such as "PC01" and "corp.local" giving "PC01.corp.local". Rows
-            ' whose remote host matches it are left out.
-            entirehost = hostname & "." & domain
+            ' The full local name, such as "PC01" and "corp.local" giving "PC01.corp.local", or
+            ' "PC01" alone with no domain. Rows whose remote host matches it are left out.
+            entirehost = If(domain = "", hostname, hostname & "." & domain)
             name = r.Cells(4).Value
             If name = entirehost Then
                 'don't add to the new dataview
@@ -194,71 +192,82 @@ Public Class Form1
     End Function
 
     Private Sub BackgroundWorker3_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker3.DoWork
-        Try
-            Button3.Enabled = False
-            purgedata()
-            insertmeplease()
-            filterRemote()
-            Button3.Enabled = True
-        Catch ex As Exception
-
-        End Try
-
+        ' The grids, tabs and buttons belong to the UI thread, so the work is handed to it.
+        Invoke(New MethodInvoker(
+            Sub()
+                Try
+                    Button3.Enabled = False
+                    purgedata()
+                    insertmeplease()
+                    filterRemote()
+                Catch ex As Exception
+                    MessageBox.Show("Error:" + ex.Message)
+                Finally
+                    Button3.Enabled = True
+                End Try
+            End Sub))
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        TabControl1.SelectedTab = TabPage1
-        GetProcessOwner()
-        filterRemote()
+        ' The grids, tabs and buttons belong to the UI thread, so the work is handed to it.
+        Invoke(New MethodInvoker(
+            Sub()
+                TabControl1.SelectedTab = TabPage1
+                GetProcessOwner()
+                filterRemote()
+            End Sub))
     End Sub
 
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
-        TabControl1.SelectedTab = TabPage1
-        Dim vbs As Double
-        Dim pid As Integer
-        Dim remotetemp As String
+        ' The grids, tabs and buttons belong to the UI thread, so the work is handed to it.
+        Invoke(New MethodInvoker(
+            Sub()
+                TabControl1.SelectedTab = TabPage1
+                Dim vbs As Double
+                Dim pid As Integer
+                Dim remotetemp As String
 
-        Dim a As New IPHelpers
-        Dim c As Integer
-        Dim sb As New System.Text.StringBuilder
-        Dim m_ClientName As String
-        DataGridView1.Rows.Clear()
-
-
-        For Each connection In a.GetAllConnections
-
-            sb.AppendFormat("{0}" & vbTab & vbTab & "{1}" & vbTab & "{2}", Process.GetProcessById(connection.PID).ProcessName, New System.Net.IPAddress(connection.localAddress).ToString, connection.LocalPort1 * 256 + connection.LocalPort2)
-            sb.AppendLine()
-            Try
-
-                m_ClientName = GetHostNameFromIP(New System.Net.IPAddress(connection.localAddress).ToString)
-                remotetemp = GetHostNameFromIP(New System.Net.IPAddress(connection.RemoteAddress).ToString)
-                Dim m_value As String
-                If Len(Process.GetProcessById(connection.PID).MainWindowTitle) > 2 Then
-                    m_value = Process.GetProcessById(connection.PID).ProcessName & " {" & Process.GetProcessById(connection.PID).MainWindowTitle & "}"
-                Else
-                    m_value = Process.GetProcessById(connection.PID).ProcessName
-                End If
-                Dim listeningport As Integer
-                listeningport = connection.LocalPort1 * 256 + connection.LocalPort2
-                pid = connection.PID
-                If grabCounters.Checked = True Then
-                    c = CInt(getprocessortime(connection.PID))
-
-                    vbs = CDbl(getvbytes(connection.PID))
+                Dim a As New IPHelpers
+                Dim c As Integer
+                Dim sb As New System.Text.StringBuilder
+                Dim m_ClientName As String
+                DataGridView1.Rows.Clear()
 
 
-                    DataGridView1.Rows.Add(New String() {m_value, pid, " ", m_ClientName, remotetemp, listeningport, c, vbs})
+                For Each connection In a.GetAllConnections
 
-                Else
-                    DataGridView1.Rows.Add(New String() {m_value, pid, " ", m_ClientName, remotetemp, listeningport, " ", " "})
-                End If
+                    Try
+                        sb.AppendFormat("{0}" & vbTab & vbTab & "{1}" & vbTab & "{2}", Process.GetProcessById(connection.PID).ProcessName, New System.Net.IPAddress(connection.localAddress).ToString, connection.LocalPort1 * 256 + connection.LocalPort2)
+                        sb.AppendLine()
 
-            Catch ex As Exception
+                        m_ClientName = GetHostNameFromIP(New System.Net.IPAddress(connection.localAddress).ToString)
+                        remotetemp = GetHostNameFromIP(New System.Net.IPAddress(connection.RemoteAddress).ToString)
+                        Dim m_value As String
+                        If Len(Process.GetProcessById(connection.PID).MainWindowTitle) > 2 Then
+                            m_value = Process.GetProcessById(connection.PID).ProcessName & " {" & Process.GetProcessById(connection.PID).MainWindowTitle & "}"
+                        Else
+                            m_value = Process.GetProcessById(connection.PID).ProcessName
+                        End If
+                        Dim listeningport As Integer
+                        listeningport = connection.LocalPort1 * 256 + connection.LocalPort2
+                        pid = connection.PID
+                        If grabCounters.Checked = True Then
+                            c = CInt(getprocessortime(connection.PID))
 
-            End Try
+                            vbs = CDbl(getvbytes(connection.PID))
 
-        Next
 
+                            DataGridView1.Rows.Add(New String() {m_value, pid, " ", m_ClientName, remotetemp, listeningport, c, vbs})
+
+                        Else
+                            DataGridView1.Rows.Add(New String() {m_value, pid, " ", m_ClientName, remotetemp, listeningport, " ", " "})
+                        End If
+
+                    Catch ex As Exception
+
+                    End Try
+
+                Next
+            End Sub))
     End Sub
 End Class

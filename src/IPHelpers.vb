@@ -42,13 +42,21 @@ Public Class IPHelpers
     ''' check for Nothing.
     ''' </summary>
     Public Function GetAllConnections() As List(Of MIB_TCPROW_OWNER_PID)
+        Dim tcpTableRecordPtr As IntPtr = IntPtr.Zero
         Try
             Dim iSize As Integer = 0
             ' The first call passes no buffer only to learn the required size in iSize. Here 2 is
             ' AF_INET (IPv4), 5 is TCP_TABLE_OWNER_PID_ALL, and True sorts the rows.
             Dim nRet As Integer = GetExtendedTcpTable(IntPtr.Zero, iSize, True, 2, 5, 0)
-            Dim tcpTableRecordPtr As IntPtr = Marshal.AllocHGlobal(iSize)
+            tcpTableRecordPtr = Marshal.AllocHGlobal(iSize)
             nRet = GetExtendedTcpTable(tcpTableRecordPtr, iSize, True, 2, 5, 0)
+            ' 122 (ERROR_INSUFFICIENT_BUFFER): the table grew since its size was learned, and iSize
+            ' now holds the new size.
+            Do While nRet = 122
+                Marshal.FreeHGlobal(tcpTableRecordPtr)
+                tcpTableRecordPtr = Marshal.AllocHGlobal(iSize)
+                nRet = GetExtendedTcpTable(tcpTableRecordPtr, iSize, True, 2, 5, 0)
+            Loop
             If nRet <> 0 Then
                 MessageBox.Show("Error:" + nRet.ToString())
                 Return Nothing
@@ -62,9 +70,10 @@ Public Class IPHelpers
                 tcpConnections.Add(tcpRow)
                 tcpRowPtr = New IntPtr(tcpRowPtr.ToInt64() + Marshal.SizeOf(tcpRow))
             Next
-            Marshal.FreeHGlobal(tcpTableRecordPtr)
             Return tcpConnections
         Catch ex As Exception
+        Finally
+            Marshal.FreeHGlobal(tcpTableRecordPtr)
         End Try
         Return Nothing
     End Function

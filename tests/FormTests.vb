@@ -95,19 +95,35 @@ Public Class FormTests
     <Fact>
     Public Sub AcquireDataWithoutNotificationListsTheConnections()
         Using connection As New LoopbackConnection
-            RunOnUiThread(
-                Sub()
-                    Dim main As Form1 = AcquireWithoutNotification(withStats:=False)
+            ' A process whose listener on 127.0.0.2 sorts after this process's rows. It is forked, so
+            ' that it is no child of this runtime, and it exits when its input closes: once one of this
+            ' process's rows is in the grid, after the table was read and before its own row is done.
+            Dim script As String = "if (fork) { wait; exit } $s = IO::Socket::INET->new(LocalAddr => '127.0.0.2', Listen => 1) or die; $| = 1; print qq(ready\n); <STDIN>"
+            Dim listener As New ProcessStartInfo("perl", "-MIO::Socket::INET -e """ & script & """") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}
+            Using exiting As Process = Process.Start(listener)
+                Assert.Equal("ready", exiting.StandardOutput.ReadLine())
+                RunOnUiThread(
+                    Sub()
+                        Dim main As Form1 = Global.io_connectionanalysis.My.MyProject.Forms.Form1
+                        AddHandler main.DataGridView1.RowsAdded,
+                            Sub(sender, e)
+                                If exiting.HasExited OrElse RowsOf(main.DataGridView1, connection.Port).Count = 0 Then Return
+                                exiting.StandardInput.Close()
+                                exiting.WaitForExit()
+                            End Sub
+                        AcquireWithoutNotification(withStats:=False)
 
-                    Dim rows As List(Of DataGridViewRow) = RowsOf(main.DataGridView1, connection.Port)
-                    Assert.NotEmpty(rows)
-                    Dim processName As String = Process.GetCurrentProcess().ProcessName
-                    Assert.StartsWith(processName, CStr(rows(0).Cells(0).Value))
-                    Assert.Equal("localhost", rows(0).Cells(4).Value)
-                    Assert.Equal(" ", rows(0).Cells(6).Value)
-                    Assert.NotEmpty(RowsOf(main.DataGridView3, connection.Port))
-                    Assert.True(main.Button3.Enabled)
-                End Sub)
+                        Assert.True(exiting.HasExited)
+                        Dim rows As List(Of DataGridViewRow) = RowsOf(main.DataGridView1, connection.Port)
+                        Assert.NotEmpty(rows)
+                        Dim processName As String = Process.GetCurrentProcess().ProcessName
+                        Assert.StartsWith(processName, CStr(rows(0).Cells(0).Value))
+                        Assert.Equal("localhost", rows(0).Cells(4).Value)
+                        Assert.Equal(" ", rows(0).Cells(6).Value)
+                        Assert.NotEmpty(RowsOf(main.DataGridView3, connection.Port))
+                        Assert.True(main.Button3.Enabled)
+                    End Sub)
+            End Using
         End Using
     End Sub
 
@@ -151,7 +167,7 @@ Public Class FormTests
             Sub()
                 Dim main As Form1 = Global.io_connectionanalysis.My.MyProject.Forms.Form1
                 Dim properties = System.Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties()
-                Dim thisMachine As String = properties.HostName & "." & properties.DomainName
+                Dim thisMachine As String = If(properties.DomainName = "", properties.HostName, properties.HostName & "." & properties.DomainName)
                 main.DataGridView1.Rows.Add(New String() {"a", "1", "o", "l", thisMachine, "80", "1", "2"})
                 main.DataGridView1.Rows.Add(New String() {"b", "2", "o", "l", "ab", "81", "1", "2"})
                 main.DataGridView1.Rows.Add(New String() {"c", "3", "o", "l", "", "82", "1", "2"})
