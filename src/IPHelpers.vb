@@ -46,16 +46,16 @@ Public Class IPHelpers
         Try
             Dim iSize As Integer = 0
             ' The first call passes no buffer only to learn the required size in iSize. Here 2 is
-            ' AF_INET (IPv4), 5 is TCP_TABLE_OWNER_PID_ALL, and True sorts the rows.
-            Dim nRet As Integer = GetExtendedTcpTable(IntPtr.Zero, iSize, True, 2, 5, 0)
+            ' AF_INET (IPv4), and True sorts the rows.
+            Dim nRet As Integer = GetExtendedTcpTable(IntPtr.Zero, iSize, True, 2, TCP_TABLE_OWNER_PID_ALL, 0)
             tcpTableRecordPtr = Marshal.AllocHGlobal(iSize)
-            nRet = GetExtendedTcpTable(tcpTableRecordPtr, iSize, True, 2, 5, 0)
+            nRet = GetExtendedTcpTable(tcpTableRecordPtr, iSize, True, 2, TCP_TABLE_OWNER_PID_ALL, 0)
             ' 122 (ERROR_INSUFFICIENT_BUFFER): the table grew since its size was learned, and iSize
             ' now holds the new size.
             Do While nRet = 122
                 Marshal.FreeHGlobal(tcpTableRecordPtr)
                 tcpTableRecordPtr = Marshal.AllocHGlobal(iSize)
-                nRet = GetExtendedTcpTable(tcpTableRecordPtr, iSize, True, 2, 5, 0)
+                nRet = GetExtendedTcpTable(tcpTableRecordPtr, iSize, True, 2, TCP_TABLE_OWNER_PID_ALL, 0)
             Loop
             If nRet <> 0 Then
                 MessageBox.Show("Error:" + nRet.ToString())
