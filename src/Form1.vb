@@ -39,31 +39,31 @@ Public Class Form1
 
     Function insertmeplease()
         TabControl1.SelectedTab = TabPage1
-        Dim c As Integer
-        Dim a As New IPHelpers
+        Dim processorTime As Integer
+        Dim ipHelper As New IPHelpers
         Dim sb As New System.Text.StringBuilder
-        Dim m_ClientName As String
-        Dim vbs As Double
+        Dim localHostName As String
+        Dim memoryMB As Double
         Dim pid As Integer
         DataGridView1.Rows.Clear()
-        Dim r As String
+        Dim remoteHostName As String
 
-        For Each connection In a.GetAllConnections
+        For Each connection In ipHelper.GetAllConnections
             ' Any failure in the process calls or host lookups below, such as a process that has
             ' exited since the table was read, skips the whole connection, so it never reaches the
             ' grid.
             Try
                 sb.AppendFormat("{0}" & vbTab & vbTab & "{1}" & vbTab & "{2}", Process.GetProcessById(connection.PID).ProcessName, New System.Net.IPAddress(connection.localAddress).ToString, connection.LocalPort1 * 256 + connection.LocalPort2)
                 sb.AppendLine()
-                m_ClientName = GetHostNameFromIP(New System.Net.IPAddress(connection.localAddress).ToString)
-                r = GetHostNameFromIP(New System.Net.IPAddress(connection.RemoteAddress).ToString)
-                Dim m_value As String
+                localHostName = GetHostNameFromIP(New System.Net.IPAddress(connection.localAddress).ToString)
+                remoteHostName = GetHostNameFromIP(New System.Net.IPAddress(connection.RemoteAddress).ToString)
+                Dim processName As String
                 ' A title longer than two characters is shown in braces, such as "notepad
                 ' {Untitled}".
                 If Len(Process.GetProcessById(connection.PID).MainWindowTitle) > 2 Then
-                    m_value = Process.GetProcessById(connection.PID).ProcessName & " {" & Process.GetProcessById(connection.PID).MainWindowTitle & "}"
+                    processName = Process.GetProcessById(connection.PID).ProcessName & " {" & Process.GetProcessById(connection.PID).MainWindowTitle & "}"
                 Else
-                    m_value = Process.GetProcessById(connection.PID).ProcessName
+                    processName = Process.GetProcessById(connection.PID).ProcessName
                 End If
                 Dim listeningport As Integer
                 ' High byte first, so LocalPort1 = 1 and LocalPort2 = 187 give 1 * 256 + 187 =
@@ -71,14 +71,14 @@ Public Class Form1
                 listeningport = connection.LocalPort1 * 256 + connection.LocalPort2
                 pid = connection.PID
                 If grabCounters.Checked = True Then
-                    c = CInt(getprocessortime(connection.PID))
-                    vbs = CDbl(getvbytes(connection.PID))
+                    processorTime = CInt(getprocessortime(connection.PID))
+                    memoryMB = CDbl(getvbytes(connection.PID))
                     ' Cell order must match the designer columns. Index 2 is a blank owner slot
                     ' that GetProcessOwner fills later, and filterRemote reads index 4 as the
                     ' remote host.
-                    DataGridView1.Rows.Add(New String() {m_value, pid, " ", m_ClientName, r, listeningport, c, vbs})
+                    DataGridView1.Rows.Add(New String() {processName, pid, " ", localHostName, remoteHostName, listeningport, processorTime, memoryMB})
                 Else
-                    DataGridView1.Rows.Add(New String() {m_value, pid, " ", m_ClientName, r, listeningport, " ", " "})
+                    DataGridView1.Rows.Add(New String() {processName, pid, " ", localHostName, remoteHostName, listeningport, " ", " "})
                 End If
 
             Catch ex As Exception
@@ -223,44 +223,44 @@ Public Class Form1
         Invoke(New MethodInvoker(
             Sub()
                 TabControl1.SelectedTab = TabPage1
-                Dim vbs As Double
+                Dim memoryMB As Double
                 Dim pid As Integer
-                Dim remotetemp As String
+                Dim remoteHostName As String
 
-                Dim a As New IPHelpers
-                Dim c As Integer
+                Dim ipHelper As New IPHelpers
+                Dim processorTime As Integer
                 Dim sb As New System.Text.StringBuilder
-                Dim m_ClientName As String
+                Dim localHostName As String
                 DataGridView1.Rows.Clear()
 
 
-                For Each connection In a.GetAllConnections
+                For Each connection In ipHelper.GetAllConnections
 
                     Try
                         sb.AppendFormat("{0}" & vbTab & vbTab & "{1}" & vbTab & "{2}", Process.GetProcessById(connection.PID).ProcessName, New System.Net.IPAddress(connection.localAddress).ToString, connection.LocalPort1 * 256 + connection.LocalPort2)
                         sb.AppendLine()
 
-                        m_ClientName = GetHostNameFromIP(New System.Net.IPAddress(connection.localAddress).ToString)
-                        remotetemp = GetHostNameFromIP(New System.Net.IPAddress(connection.RemoteAddress).ToString)
-                        Dim m_value As String
+                        localHostName = GetHostNameFromIP(New System.Net.IPAddress(connection.localAddress).ToString)
+                        remoteHostName = GetHostNameFromIP(New System.Net.IPAddress(connection.RemoteAddress).ToString)
+                        Dim processName As String
                         If Len(Process.GetProcessById(connection.PID).MainWindowTitle) > 2 Then
-                            m_value = Process.GetProcessById(connection.PID).ProcessName & " {" & Process.GetProcessById(connection.PID).MainWindowTitle & "}"
+                            processName = Process.GetProcessById(connection.PID).ProcessName & " {" & Process.GetProcessById(connection.PID).MainWindowTitle & "}"
                         Else
-                            m_value = Process.GetProcessById(connection.PID).ProcessName
+                            processName = Process.GetProcessById(connection.PID).ProcessName
                         End If
                         Dim listeningport As Integer
                         listeningport = connection.LocalPort1 * 256 + connection.LocalPort2
                         pid = connection.PID
                         If grabCounters.Checked = True Then
-                            c = CInt(getprocessortime(connection.PID))
+                            processorTime = CInt(getprocessortime(connection.PID))
 
-                            vbs = CDbl(getvbytes(connection.PID))
+                            memoryMB = CDbl(getvbytes(connection.PID))
 
 
-                            DataGridView1.Rows.Add(New String() {m_value, pid, " ", m_ClientName, remotetemp, listeningport, c, vbs})
+                            DataGridView1.Rows.Add(New String() {processName, pid, " ", localHostName, remoteHostName, listeningport, processorTime, memoryMB})
 
                         Else
-                            DataGridView1.Rows.Add(New String() {m_value, pid, " ", m_ClientName, remotetemp, listeningport, " ", " "})
+                            DataGridView1.Rows.Add(New String() {processName, pid, " ", localHostName, remoteHostName, listeningport, " ", " "})
                         End If
 
                     Catch ex As Exception
