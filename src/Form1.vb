@@ -9,9 +9,7 @@ Public Class Form1
     ''' Reverse DNS lookup. An address with no name throws, and the caller's Try drops that row.
     ''' </summary>
     Public Function GetHostNameFromIP(ByRef IP As String) As String
-        Dim objHostEntry As System.Net.IPHostEntry
-        objHostEntry = System.Net.Dns.GetHostByAddress(IP)
-        Return objHostEntry.HostName
+        Return System.Net.Dns.GetHostByAddress(IP).HostName
     End Function
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
@@ -132,15 +130,11 @@ Public Class Form1
             Dim objSearcher As New System.Management.ManagementObjectSearcher( _
                         "root\CIMV2", _
                         "SELECT * FROM Win32_PerfFormattedData_PerfProc_Process WHERE idprocess = " & CInt(PID) & "")
-            Dim vb As ULong
-            Dim mb2 As Object
-            Dim vbs As Object
+            Dim workingSet As ULong
             For Each objMO As System.Management.ManagementObject In objSearcher.Get()
-                vb = objMO("WorkingSet")
+                workingSet = objMO("WorkingSet")
                 ' Working set bytes to megabytes, so 52428800 gives 50, formatted as "50.00".
-                mb2 = vb / 1024 / 1024
-                vbs = Format(mb2, "###,###,##0.00")
-                Return vbs
+                Return Format(workingSet / 1024 / 1024, "###,###,##0.00")
             Next
         Catch err As Exception
             System.Console.WriteLine(err.ToString())
